@@ -111,6 +111,10 @@ Public Class frmMain
         Call ShowProgress(False, True)
         Me.Update()
     End Sub
+    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' F5 refreshes the report, as switching the view does.
+        If e.KeyCode = Keys.F5 Then Call sRefresh()
+    End Sub
     Public Sub write_status(ByRef s As String)
         lbSysInfo.Items.Add(s)
         ' Print errors are ignored so the list box still fills when the status file is not open,

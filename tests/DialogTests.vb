@@ -1,0 +1,29 @@
+' The tests share frmMain.DefInstance and the Defines module, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Class DialogTests
+
+    <Theory>
+    <InlineData(0, "Confirm Logoff")>
+    <InlineData(2, "Confirm Restart")>
+    <InlineData(8, "Confirm ShutDown")>
+    <InlineData(1, "Confirm")>
+    Public Sub ConfirmTitlesItselfFromTheAction(ByVal action As Long, ByVal title As String)
+        lAction = action
+        Using f As New frmConfirm
+            f.Show()
+            Assert.Equal(title, f.Text)
+            Assert.False(f.DateTimePicker1.Enabled)
+            f.chkImmediate.Checked = False
+            Assert.True(f.DateTimePicker1.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheVersion()
+        Using f As New About
+            f.Show()
+            Assert.Equal("v1.0.0", f.lblVersion.Text)
+        End Using
+    End Sub
+End Class
