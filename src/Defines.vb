@@ -16,13 +16,13 @@ Module Defines
     Public CPUInfo
 
     ''' <summary>
-    ''' Integer tops out at 2,147,483,647, so these four must stay below that in whatever unit they
-    ''' carry.
+    ''' These four hold byte counts from GlobalMemoryStatusEx, so they are Long to carry memory
+    ''' past 2 GB.
     ''' </summary>
-    Public TotalVirtual As Integer
-    Public TotalPhysical As Integer
-    Public AvailablePhysical As Integer
-    Public AvailableVirtual As Integer
+    Public TotalVirtual As Long
+    Public TotalPhysical As Long
+    Public AvailablePhysical As Long
+    Public AvailableVirtual As Long
 
     'system variables
     Public sMachineName As String
