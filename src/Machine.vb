@@ -872,7 +872,7 @@ Public Class Machine
             For iCount = 0 To UBound(vMonitors)
                 ' Default_Monitor entries are skipped, so their slots stay Nothing and the array
                 ' length still matches the subkey count.
-                If vMonitors(iCount) = "Default_Monitor" Then
+                If StrComp(vMonitors(iCount), "Default_Monitor", vbTextCompare) = 0 Then
 
                 Else
                     sSubKey = "SYSTEM\CurrentControlSet\Enum\DISPLAY\" & vMonitors(iCount)
@@ -994,7 +994,7 @@ Public Class Machine
             ' wins. With none, the result is Nothing.
             For iCount = 0 To UBound(vMonitors)
 
-                If vMonitors(iCount) = "Default_Monitor" Then
+                If StrComp(vMonitors(iCount), "Default_Monitor", vbTextCompare) = 0 Then
 
                 Else
                     sSubKey = "SYSTEM\CurrentControlSet\Enum\DISPLAY\" & vMonitors(iCount)

@@ -811,18 +811,18 @@ Public Class frmMain
                 T = New System.Windows.Forms.TreeNode("Model:    " & sModel)
                 T.ImageIndex = 6
                 T.SelectedImageIndex = 6
-                tvDisplay.Nodes(0).Nodes(iCount - 1).Nodes.Add(T)
+                tvDisplay.Nodes(0).LastNode.Nodes.Add(T)
 
 
                 T = New System.Windows.Forms.TreeNode("Manufacturer:    " & Mid(sMonitor, InStr(sMonitor, "+") + 1))
                 T.ImageIndex = 6
                 T.SelectedImageIndex = 6
-                tvDisplay.Nodes(0).Nodes(iCount - 1).Nodes.Add(T)
+                tvDisplay.Nodes(0).LastNode.Nodes.Add(T)
 
                 T = New System.Windows.Forms.TreeNode("Screen resolution:    " & mData.ScreenResolution)
                 T.ImageIndex = 6
                 T.SelectedImageIndex = 6
-                tvDisplay.Nodes(0).Nodes(iCount - 1).Nodes.Add(T)
+                tvDisplay.Nodes(0).LastNode.Nodes.Add(T)
             End If
         Next
         tvDisplay.ExpandAll()
