@@ -360,6 +360,11 @@ Public Class frmMain
                 ' Show the PrintPreviewDialog modally.
                 PrintPreviewDialog1.ShowDialog()
 
+                ' The preview read the report to its end and, under Mono, leaves the document on its
+                ' preview controller, so printing starts again from the top on the standard one.
+                streamToPrint.BaseStream.Position = 0
+                streamToPrint.DiscardBufferedData()
+                pd.PrintController = New StandardPrintController()
                 pd.Print()
             Finally
                 streamToPrint.Close()
@@ -426,10 +431,9 @@ Public Class frmMain
         Loop
 
         ' If there are lines left, the PrintPage event is raised again.
-        If (Not (line Is Nothing)) Then
-            ' Another page is requested whenever the last read returned a line, including when the
-            ' file ends exactly at a page break. The next call then reads Nothing at once and ends
-            ' the document.
+        If streamToPrint.Peek() >= 0 Then
+            ' Another page is requested only while the report has lines left, so a report that
+            ' ends exactly at a page break prints no blank page after it.
             ev.HasMorePages = True
         Else
             ev.HasMorePages = False

@@ -9,7 +9,7 @@ Public Class MachineRulesTests
         Assert.Equal(New String() {"x86 Family 6 GenuineIntel 2400 MHz", "x86 Family 6 GenuineIntel 2400 MHz"}, m.Processors)
         ' One entry from every section, each section appended after the ones before it.
         Dim fixes As String() = m.HotFixes.Select(Function(s) s.ToLower).ToArray
-        Assert.Equal(8, fixes.Length)
+        Assert.Equal(32, fixes.Length)
         For Each fix As String In New String() {"kb100001 - hotfix one", "kb100002 - hotfix two", "s100003 - framework fix three", _
                 "s100004 - framework fix four", "q100005 - data fix five", "wm100006 - player fix six", _
                 "kb100007 - xp fix seven", "kb100008 - xp fix eight"}

@@ -34,7 +34,7 @@ Public Class MainFormTests
             Assert.Equal(1, monitors.Count)
             Assert.Equal("Model:    Test Monitor", monitors(0).Nodes(0).Text)
             Assert.Equal("Manufacturer:    Test Displays", monitors(0).Nodes(1).Text)
-            Assert.Equal("8 HotFix(s) installed", f.tvHotFixes.Nodes(0).Text)
+            Assert.Equal("32 HotFix(s) installed", f.tvHotFixes.Nodes(0).Text)
             Assert.Equal("2 Scheduled Programs", f.tvStartup.Nodes(0).Text)
             Assert.Equal("1 Network card(s) installed", f.tvNetworkCards.Nodes(0).Text)
             Assert.Equal("test printer", f.tvPrinters.Nodes(0).Nodes(0).Text.ToLower)

@@ -34,6 +34,10 @@ Public Module TestMachine
         Keys(lm, NT & "\NetworkCards\1", "Description", "Test NIC")
         Keys(lm, NT & "\HotFix\KB100001", "Fix Description", "Hotfix one")
         Keys(lm, NT & "\HotFix\KB100002", "Fix Description", "Hotfix two")
+        ' Enough more hotfixes to make the report longer than a printed page.
+        For i As Integer = 1 To 24
+            Keys(lm, NT & "\HotFix\KB2000" & i.ToString("00"), "Fix Description", "Hotfix " & i)
+        Next
         Keys(lm, NT & "\Winlogon", "DefaultDomainName", "TESTDOMAIN")
         Keys(lm, WIN, "ProductId", "11111-222-3333333-44444")
         Keys(lm, WIN & "\WindowsUpdate\OemInfo", "WbemOem", "Test Maker", "WbemProduct", "Test Model")
