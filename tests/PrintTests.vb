@@ -23,14 +23,19 @@ Public Class PrintTests
         Dim f As frmMain = ShowMainForm()
         Dim pages As Integer = 0
         Dim closer As New Timer With {.Interval = 500}
+        Dim giveUp As Date = Now.AddSeconds(20)
         Try
             AddHandler closer.Tick, Sub()
-                                        If f.PrintPreviewDialog1.Visible Then
-                                            closer.Stop()
+                                        If pages = 0 AndAlso f.PrintPreviewDialog1.Visible Then
                                             ' StartPage stops at the last page.
                                             f.PrintPreviewDialog1.PrintPreviewControl.StartPage = 1000
                                             pages = f.PrintPreviewDialog1.PrintPreviewControl.StartPage + 1
                                             f.PrintPreviewDialog1.Close()
+                                        ElseIf Now > giveUp Then
+                                            ' Any window left open, such as an error message, is closed so that the test ends.
+                                            For Each other As Form In Application.OpenForms.OfType(Of Form).Where(Function(o) o IsNot f).ToArray
+                                                other.Close()
+                                            Next
                                         End If
                                     End Sub
             closer.Start()
