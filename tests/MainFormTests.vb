@@ -53,19 +53,9 @@ Public Class MainFormTests
     <Fact>
     Public Sub RestartIsScheduledAndRequestedOnceItsTimeHasPassed()
         Dim f As frmMain = ShowMainForm()
-        Dim answer As New Timer With {.Interval = 50}
         Try
             If IO.File.Exists(ExitLog) Then IO.File.Delete(ExitLog)
-            ' Answers Yes in the confirm dialog while it is shown modally.
-            AddHandler answer.Tick, Sub()
-                                        Dim confirm As frmConfirm = Application.OpenForms.OfType(Of frmConfirm)().FirstOrDefault()
-                                        If confirm IsNot Nothing Then
-                                            answer.Stop()
-                                            confirm.btnYes.PerformClick()
-                                        End If
-                                    End Sub
-            answer.Start()
-            ClickToolbar(f, 2)
+            Assert.Equal("Confirm Restart", ClickToolbarAndAnswer(f, 2, True))
 
             Assert.Matches("^ The computer TESTPC will restart at \S.* on \S+$", f.sbStatusBar.Text)
             Assert.True(f.ActionTimer.Enabled)
@@ -85,7 +75,30 @@ Public Class MainFormTests
             Assert.False(f.Timer1.Enabled)
             Assert.True(f.Visible)
         Finally
-            answer.Dispose()
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachActionCodeRequestsItsOwnExitAndNoSchedulesNothing()
+        Prepare()
+        If IO.File.Exists(ExitLog) Then IO.File.Delete(ExitLog)
+        TakeAction(0)
+        TakeAction(8)
+        TakeAction(2)
+        TakeAction(5)
+        Assert.Equal(New String() {"ExitWindowsEx(0, 0): log off", "ExitWindowsEx(1, 0): shut down", "ExitWindowsEx(2, 0): restart"}, _
+                     IO.File.ReadAllLines(ExitLog))
+
+        Dim f As frmMain = ShowMainForm()
+        Try
+            Assert.Equal("Confirm Logoff", ClickToolbarAndAnswer(f, 0, False))
+            Assert.Equal(0, lAction)
+            Assert.Equal("Confirm ShutDown", ClickToolbarAndAnswer(f, 1, False))
+            Assert.Equal(8, lAction)
+            Assert.False(f.ActionTimer.Enabled)
+            Assert.True(f.Visible)
+        Finally
             f.Dispose()
         End Try
     End Sub

@@ -97,6 +97,27 @@ Public Module TestMachine
         Next
     End Sub
 
+    ''' <summary>
+    ''' Clicks the toolbar button with the given Tag and answers the confirm dialog that it shows
+    ''' modally with Yes or No; returns the dialog's title.
+    ''' </summary>
+    Public Function ClickToolbarAndAnswer(ByVal f As frmMain, ByVal tag As Integer, ByVal yes As Boolean) As String
+        Dim title As String = Nothing
+        Using answer As New Timer With {.Interval = 50}
+            AddHandler answer.Tick, Sub()
+                                        Dim confirm As frmConfirm = Application.OpenForms.OfType(Of frmConfirm)().FirstOrDefault()
+                                        If confirm IsNot Nothing AndAlso confirm.Visible Then
+                                            answer.Stop()
+                                            title = confirm.Text
+                                            If yes Then confirm.btnYes.PerformClick() Else confirm.btnNo.PerformClick()
+                                        End If
+                                    End Sub
+            answer.Start()
+            ClickToolbar(f, tag)
+        End Using
+        Return title
+    End Function
+
     ''' <summary>Runs the message loop for a while, so that timers tick.</summary>
     Public Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)
