@@ -368,7 +368,7 @@ Partial Class frmMain
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(632, 453)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.ProgressBar1, Me.TabControl2, Me.lbSysInfo, Me.sbStatusBar, Me.tbButtons, Me.lnklblEvtaro})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.lnklblEvtaro, Me.ProgressBar1, Me.TabControl2, Me.lbSysInfo, Me.sbStatusBar, Me.tbButtons})
         Me.KeyPreview = True
         Me.Menu = Me.MainMenu1
         Me.Name = "frmMain"

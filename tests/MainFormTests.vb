@@ -104,6 +104,16 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub TheHomePageLinkLiesAboveTheToolbar()
+        Dim f As frmMain = ShowMainForm()
+        Try
+            Assert.True(f.Controls.GetChildIndex(f.lnklblEvtaro) < f.Controls.GetChildIndex(f.tbButtons))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub F5RefreshesTheReportAndFileExitCloses()
         Dim f As frmMain = ShowMainForm()
         Dim before As Integer = f.lbSysInfo.Items.Count
