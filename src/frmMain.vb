@@ -187,6 +187,7 @@ Public Class frmMain
         ' Both timers stop before Close so no tick can call TakeAction while the form is closing.
         ActionTimer.Enabled = False
         Timer1.Enabled = False
+        Call RemoveTrayIcon()
         Me.Close()
     End Sub
     Private Sub StopTimer_Clicked(ByVal sender As Object, ByVal e As EventArgs)

@@ -80,6 +80,21 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub TheTrayExitRemovesTheIconAndClosesTheForm()
+        Dim f As frmMain = ShowMainForm()
+        Try
+            Assert.Equal("Confirm Restart", ClickToolbarAndAnswer(f, 2, True))
+            Dim iconDisposed As Boolean = False
+            AddHandler f.notifyicon.Disposed, Sub() iconDisposed = True
+            f.notifyicon.ContextMenu.MenuItems(3).PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.True(iconDisposed)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachActionCodeRequestsItsOwnExitAndNoSchedulesNothing()
         Prepare()
         If IO.File.Exists(ExitLog) Then IO.File.Delete(ExitLog)
