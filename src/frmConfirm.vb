@@ -49,13 +49,13 @@ Public Class frmConfirm
         Dim sChosenTime As String
         Dim iIndex As Integer
 
-        ' The Object converts to the current culture's date and time text, and the first space
-        ' splits the two. For example, "9:30:00 PM" becomes the time part. Text without a space
-        ' makes iIndex 0, and Mid then fails.
-        iIndex = InStr(CType(vScheduledTime, String), " ")
+        ' The Object is formatted as the current culture's date and time text, with the time even
+        ' at midnight, and the first space splits the two. For example, "9:30:00 PM" becomes the
+        ' time part.
+        iIndex = InStr(Format(vScheduledTime, "G"), " ")
 
-        sChosenDate = Mid(CType(vScheduledTime, String), 1, iIndex - 1)
-        sChosenTime = Mid(CType(vScheduledTime, String), iIndex + 1)
+        sChosenDate = Mid(Format(vScheduledTime, "G"), 1, iIndex - 1)
+        sChosenTime = Mid(Format(vScheduledTime, "G"), iIndex + 1)
 
         frmMain.DefInstance.SetStatusBarText(sAction & sChosenTime & " on " & sChosenDate)
         ' Yes tells a caller using ShowDialog that the action was confirmed.

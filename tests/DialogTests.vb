@@ -20,6 +20,24 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub YesAtMidnightPutsItsTimeAndDateInTheStatusBar()
+        Dim f As frmMain = ShowMainForm()
+        Try
+            sAction = " The computer TESTPC will restart at "
+            Dim midnight As Date = Today.AddDays(1)
+            Using confirm As New frmConfirm
+                confirm.Show()
+                confirm.chkImmediate.Checked = False
+                confirm.DateTimePicker1.Value = midnight
+                confirm.btnYes.PerformClick()
+            End Using
+            Assert.Equal(sAction & midnight.ToString("T") & " on " & midnight.ToString("d"), f.sbStatusBar.Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheVersion()
         Using f As New About
             f.Show()
