@@ -306,13 +306,11 @@ Public Class Machine
     Public ReadOnly Property TimeZone() As String
         Get
             On Error Resume Next
-            ' StandardName is read first, then only its first word from fCutWord is used as the
-            ' subkey under Time Zones. For example, "Pacific Standard Time" looks up "Time
-            ' Zones\Pacific" and returns its Display value. fCutWord also cuts that word out of
-            ' the return variable, but the next assignment replaces it. Any error leaves whatever
-            ' was assigned last.
+            ' StandardName is read first and names the subkey under Time Zones. For example,
+            ' "Pacific Standard Time" looks up "Time Zones\Pacific Standard Time" and returns its
+            ' Display value. Any error leaves whatever was assigned last.
             TimeZone = Registry.LocalMachine.OpenSubKey(TIME_ZONE_NAME_KEY).GetValue(TIME_ZONE_NAME_DATA_KEY)
-            TimeZone = Registry.LocalMachine.OpenSubKey(TIME_ZONE_KEY & "\" & fCutWord(TimeZone)).GetValue(TIME_ZONE_DATA_KEY)
+            TimeZone = Registry.LocalMachine.OpenSubKey(TIME_ZONE_KEY & "\" & TimeZone).GetValue(TIME_ZONE_DATA_KEY)
             On Error GoTo 0
         End Get
     End Property

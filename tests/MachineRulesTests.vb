@@ -23,7 +23,7 @@ Public Class MachineRulesTests
     <Fact>
     Public Sub TimeZoneUpTimeAndPageFile()
         Dim m As New Machine
-        ' The first word of "Tokyo Standard Time" names the Time Zones key.
+        ' The standard name, "Tokyo Standard Time", names the Time Zones key.
         Assert.Equal("(GMT+09:00) Osaka, Sapporo, Tokyo", m.TimeZone)
 
         Dim up As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(m.SystemUpTime, _

@@ -42,7 +42,7 @@ Public Module TestMachine
         Keys(lm, WIN, "ProductId", "11111-222-3333333-44444")
         Keys(lm, WIN & "\WindowsUpdate\OemInfo", "WbemOem", "Test Maker", "WbemProduct", "Test Model")
         Keys(lm, WIN & "\Telephony", "DomainName", "")
-        Keys(lm, WIN & "\Time Zones\Tokyo", "Display", "(GMT+09:00) Osaka, Sapporo, Tokyo")
+        Keys(lm, WIN & "\Time Zones\Tokyo Standard Time", "Display", "(GMT+09:00) Osaka, Sapporo, Tokyo")
         Keys(lm, WIN & "\Run", "Tray", "C:\tray.exe", "Agent", "C:\agent.exe /quiet")
         Keys(lm, UPD & ".NETFramework\1.1\S100003", "Description", "Framework fix three")
         Keys(lm, UPD & ".NETFramework\2.0\S100004", "Description", "Framework fix four")
