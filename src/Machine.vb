@@ -21,7 +21,7 @@ Public Class Machine
     Declare Function GetVersionExA Lib "kernel32" (ByRef lpVersionInformation As _
         OSVERSIONINFO) As Integer
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    Private Declare Function GetTickCount Lib "kernel32" () As UInteger
 
     Private Declare Sub GlobalMemoryStatus Lib "kernel32" _
         (ByRef lpBuffer As MemoryStatus)
@@ -56,12 +56,12 @@ Public Class Machine
     Private Structure MemoryStatus
         Dim dwLength As Integer
         Dim dwMemoryLoad As Integer
-        Dim dwTotalPhys As Integer
-        Dim dwAvailPhys As Integer
-        Dim dwTotalPageFile As Integer
-        Dim dwAvailPageFile As Integer
-        Dim dwTotalVirtual As Integer
-        Dim dwAvailVirtual As Integer
+        Dim dwTotalPhys As UInteger
+        Dim dwAvailPhys As UInteger
+        Dim dwTotalPageFile As UInteger
+        Dim dwAvailPageFile As UInteger
+        Dim dwTotalVirtual As UInteger
+        Dim dwAvailVirtual As UInteger
     End Structure
 
     ''' <summary>
@@ -822,15 +822,15 @@ Public Class Machine
     Public Sub GetMemInfo()
         Dim mStatus As MemoryStatus
         GlobalMemoryStatus(mStatus)
-        Dim iVal As Integer
+        Dim iVal As Long
         Dim sVal As Integer
         Dim iRound As Integer
         Dim iTemp As Integer
 
-        iVal = CInt(mStatus.dwTotalPhys)
-        ' Bytes are divided by 1024*1000. Assigning the result to an Integer rounds it to the
+        iVal = CLng(mStatus.dwTotalPhys)
+        ' Bytes are divided by 1024*1024. Assigning the result to an Integer rounds it to the
         ' nearest whole number instead of truncating.
-        iRound = iVal / (1024 * 1000)
+        iRound = iVal / 1048576
 
         ' Totals above 128 are rounded to the nearest multiple of 128. For example, 500 / 128 =
         ' 3.906, which rounds to 4, giving "512 MB", and 130 gives "128 MB".
@@ -844,18 +844,18 @@ Public Class Machine
 
         sTotalPhysical = iRound & " MB"
 
-        iVal = CInt(mStatus.dwAvailPhys)
-        iRound = iVal / (1024 * 1000)
+        iVal = CLng(mStatus.dwAvailPhys)
+        iRound = iVal / 1048576
         sAvailablePhysical = CStr(iRound) & " MB"
 
-        iVal = CInt(mStatus.dwTotalVirtual)
-        iRound = iVal / (1024 * 1000)
+        iVal = CLng(mStatus.dwTotalVirtual)
+        iRound = iVal / 1048576
         sTotalVirtual = CStr(iRound) & " MB"
 
-        Dim iTemp1 As Integer
+        Dim iTemp1 As Long
 
-        iTemp1 = CInt(mStatus.dwAvailVirtual)
-        iRound = iTemp1 / (1024 * 1000)
+        iTemp1 = CLng(mStatus.dwAvailVirtual)
+        iRound = iTemp1 / 1048576
         sAvailableVirtual = CStr(iRound) & " MB"
     End Sub
 

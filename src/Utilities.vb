@@ -2,27 +2,28 @@ Option Explicit On
 Module Utilities
 
   Public Structure LUID
-    Dim LowPart As Long
-    Dim HighPart As Long
+    Dim LowPart As Integer
+    Dim HighPart As Integer
   End Structure
   Public Structure LUID_AND_ATTRIBUTES
     Dim pLuid As LUID
-    Dim Attributes As Long
+    Dim Attributes As Integer
   End Structure
   Public Structure TOKEN_PRIVILEGES
-    Dim PrivilegeCount As Long
-    Dim Privileges() As LUID_AND_ATTRIBUTES
+    Dim PrivilegeCount As Integer
+    <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=ANYSIZE_ARRAY)> Dim Privileges() As LUID_AND_ATTRIBUTES
   End Structure
   Private Declare Function GetCurrentProcess Lib "kernel32" () As Long
-  Private Declare Function OpenProcessToken Lib "advapi32" (ByVal ProcessHandle As Long, ByVal DesiredAccess As Long, TokenHandle As Long) As Long
-  Private Declare Function LookupPrivilegeValue Lib "advapi32" Alias "LookupPrivilegeValueA" (ByVal lpSystemName As String, ByVal lpName As String, lpLuid As LUID) As Long
-  Private Declare Function AdjustTokenPrivileges Lib "advapi32" (ByVal TokenHandle As Long, ByVal DisableAllPrivileges As Long, NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Long, PreviousState As TOKEN_PRIVILEGES, ReturnLength As Long) As Long
+  Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
+  Private Declare Function OpenProcessToken Lib "advapi32" (ByVal ProcessHandle As Long, ByVal DesiredAccess As Long, ByRef TokenHandle As Long) As Long
+  Private Declare Function LookupPrivilegeValue Lib "advapi32" Alias "LookupPrivilegeValueA" (ByVal lpSystemName As String, ByVal lpName As String, ByRef lpLuid As LUID) As Long
+  Private Declare Function AdjustTokenPrivileges Lib "advapi32" (ByVal TokenHandle As Long, ByVal DisableAllPrivileges As Long, ByRef NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Long, ByRef PreviousState As TOKEN_PRIVILEGES, ByRef ReturnLength As Long) As Long
 
   Private Const TOKEN_ADJUST_PRIVILEGES = &H20
   Private Const TOKEN_QUERY = &H8
   Private Const SE_PRIVILEGE_ENABLED = &H2
   Private Const ANYSIZE_ARRAY = 1
-  Private Declare Function GetTickCount Lib "kernel32" () As Integer
+  Private Declare Function GetTickCount Lib "kernel32" () As UInteger
 
   '******************************************
   ' Declarations for Get CPU Type and Speed
@@ -210,7 +211,7 @@ Module Utilities
     GlobalMemoryStatusEx(tmpMem)
 
     TotalPhysical = tmpMem.dwTotalPhys
-    stmpMemSize = (TotalPhysical) / 1024000
+    stmpMemSize = (TotalPhysical) / 1048576
     temp = CInt(stmpMemSize)
     If temp > 128 Then
       multiples = CInt(temp / 128)
@@ -220,18 +221,18 @@ Module Utilities
     sTotalPhysical = CStr(temp) & " MB"
 
     AvailablePhysical = tmpMem.dwAvailPhys
-    stmpMemSize = (AvailablePhysical) / 1024000
+    stmpMemSize = (AvailablePhysical) / 1048576
     temp = CInt(stmpMemSize)
     sAvailablePhysical = CStr(temp) & " MB"
 
 
     TotalVirtual = tmpMem.dwTotalVirtual
-    stmpMemSize = (TotalVirtual) / 1024000
+    stmpMemSize = (TotalVirtual) / 1048576
     temp = CInt(stmpMemSize)
     sTotalVirtual = CStr(temp) & " MB"
 
     AvailableVirtual = tmpMem.dwAvailVirtual
-    stmpMemSize = (AvailableVirtual) / 1024000
+    stmpMemSize = (AvailableVirtual) / 1048576
     temp = CInt(stmpMemSize)
     sAvailableVirtual = CStr(temp) & " MB"
 
@@ -317,7 +318,7 @@ Module Utilities
       iDays = CInt(iHours \ 24)
       iHours = iHours Mod 24
     End If
-    iMinutes = CInt(iTemp Mod 3600 \ 60)
+    iMinutes = CInt((iTemp Mod 3600) \ 60)
     iSeconds = CInt((iTemp Mod 3600) Mod 60)
 
 
@@ -368,11 +369,12 @@ Module Utilities
     tp.Privileges(0).Attributes = SE_PRIVILEGE_ENABLED
     tp.Privileges(0).pLuid = luid
     lRet = AdjustTokenPrivileges(hToken, False, tp, 4 + (12 * tp.PrivilegeCount), tpPrevious, 4 + (12 * tpPrevious.PrivilegeCount))
+    lRet = CloseHandle(hToken)
     On Error GoTo 0
   End Sub
 
   Public Function IsWinNT() As Boolean
-    IsWinNT = CBool(IIf(OSVersion = "Microsoft Windows NT", True, False))
+    IsWinNT = CBool(IIf(OSPlatform = "Microsoft Windows NT" Or OSVersion = "5.1", True, False))
   End Function
 
   Public Sub ShutDownNT(Optional ByVal Force As Boolean = False)

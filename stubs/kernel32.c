@@ -1,6 +1,7 @@
 /* Stand-in for the Windows kernel32.dll: only the functions that the program declares and calls,
    answering as a Windows XP machine (5.1 build 2600, Service Pack 2) with this machine's
    processors, memory and up time. Built into libkernel32.so by stubs/Makefile. */
+#include <stdlib.h>
 #include <string.h>
 #include <stdint.h>
 #include <stdio.h>
@@ -92,9 +93,15 @@ void GlobalMemoryStatusEx(MEMORYSTATUSEX *status)
     status->ullAvailExtendedVirtual = 0;
 }
 
+/* Where the environment variable GETTICKCOUNT_ADD_SECONDS is set, that many seconds are added to
+   the up time, so that a test can stand for a machine that has run for weeks. */
 uint32_t GetTickCount(void)
 {
     struct timespec now;
+    const char *add = getenv("GETTICKCOUNT_ADD_SECONDS");
+
     clock_gettime(CLOCK_BOOTTIME, &now);
+    if (add)
+        now.tv_sec += atoll(add);
     return (uint32_t)(now.tv_sec * 1000ULL + now.tv_nsec / 1000000);
 }

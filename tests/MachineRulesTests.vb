@@ -35,6 +35,13 @@ Public Class MachineRulesTests
         Assert.InRange(parts(3), 0, 59)
         Dim seconds As Double = Double.Parse(IO.File.ReadAllText("/proc/uptime").Split(" "c)(0), Globalization.CultureInfo.InvariantCulture)
         Assert.InRange(((parts(0) * 24 + parts(1)) * 60 + parts(2)) * 60 + parts(3), seconds - 2, seconds + 2)
+        ' A machine up for 30 days more, past the 24.8 days that a signed tick count holds.
+        Environment.SetEnvironmentVariable("GETTICKCOUNT_ADD_SECONDS", CStr(30 * 86400))
+        Try
+            Assert.StartsWith(CStr(30 + Int(seconds / 86400)) & " Days, ", m.SystemUpTime)
+        Finally
+            Environment.SetEnvironmentVariable("GETTICKCOUNT_ADD_SECONDS", Nothing)
+        End Try
 
         Dim sPage As String = "D:\pagefile.sys 1024 2048"
         FindMinMaxPageSize(sPage)
@@ -44,10 +51,16 @@ Public Class MachineRulesTests
     End Sub
 
     <Fact>
+    Public Sub AnNTFamilySystemIsNTForTheShutDownPrivilege()
+        GetOSInfo()
+        Assert.True(IsWinNT())
+    End Sub
+
+    <Fact>
     Public Sub TotalMemoryIsRoundedToMultiplesOf128MB()
         GetMemInfo()
         Dim meminfo As String = IO.File.ReadAllLines("/proc/meminfo").First(Function(l) l.StartsWith("MemTotal:"))
-        Dim exact As Double = CDbl(meminfo.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1)) * 1024 / 1024000
+        Dim exact As Double = CDbl(meminfo.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)(1)) * 1024 / 1048576
         Dim total As Integer = CInt(sTotalPhysical.Replace(" MB", ""))
         Assert.Equal(0, total Mod 128)
         Assert.InRange(total, exact - 64, exact + 64)
