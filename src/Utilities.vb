@@ -435,7 +435,7 @@ Module Utilities
 
   Public Sub CheckForUpdate()
     Dim url As String
-    url = "http://updates.example/Software/SIDotNetSetup.exe"
+    url = "https://updates.example/Software/SIDotNetSetup.exe"
     DoFileDownload(url)
   End Sub
 

@@ -917,6 +917,7 @@ Public Class frmMain
     Private Sub FillStartupTab()
         Dim iCount As Integer, sStartup() As String, T As System.Windows.Forms.TreeNode
 
+        On Error Resume Next
         tvStartup.Nodes(0).Remove()
 
         sStartup = mData.StartupPrograms
@@ -930,6 +931,7 @@ Public Class frmMain
             tvStartup.Nodes(0).Nodes.Add(T)
         Next
         tvStartup.ExpandAll()
+        On Error GoTo 0
     End Sub
     Private Sub FillDrivesTab()
         Dim objItem As Object
@@ -943,6 +945,7 @@ Public Class frmMain
         tvDrives.Nodes.Add("Disk Drive(s) installed")
         ' The FileSystemObject is late-bound. If it cannot be created, the tab keeps only its root
         ' node.
+        Err.Clear()
         objItem = CreateObject("Scripting.FileSystemObject")
         If Err.Number Then Exit Sub
         objDrives = objItem.Drives
