@@ -109,9 +109,9 @@ Module HardDisk
                 sFullDrive = CStr(BytesToMegabytes(d.AvailableSpace)) & " MB"
 
                 fla = Hex(d.SerialNumber)
-                ' Hex drops leading zeros, so a 7-digit serial is padded to 8 before splitting,
-                ' e.g. 1A2B3C4 becomes 01A2-B3C4.
-                If Len(fla) < 8 Then fla = "0" & fla
+                ' Hex drops leading zeros, so a shorter serial is padded to 8 digits before
+                ' splitting, e.g. 1A2B3C4 becomes 01A2-B3C4.
+                If Len(fla) < 8 Then fla = StrDup(8 - Len(fla), "0") & fla
                 fla = Mid(fla, 1, 4) & "-" & Mid(fla, 5)
 
                 If Len(sFullDrive) < 8 Then

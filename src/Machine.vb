@@ -9,7 +9,7 @@ Public Class Machine
 
 #Region "Declarations"
 
-    Private Declare Function waveOutGetNumDevs Lib "winmm.dll" () As Long
+    Private Declare Function waveOutGetNumDevs Lib "winmm.dll" () As Integer
 
     ''' <summary>
     ''' Both declarations share one entry point and differ only by structure type. The constructor
@@ -530,12 +530,12 @@ Public Class Machine
     Public ReadOnly Property OSInstallDate() As String
         Get
             On Error Resume Next
-            ' InstallDate is read as a count of seconds and added to 1 Jan 1970. The result is
-            ' returned as a date string in the current culture's format.
+            ' InstallDate counts the seconds after 1 Jan 1970 UTC and is shown in local time. The
+            ' result is returned as a date string in the current culture's format.
             Dim sReg As String = Registry.LocalMachine.OpenSubKey(OS_INSTALL_DATE_KEY).GetValue(OS_INSTALL_DATE_DATA_KEY)
             Dim lDate As Integer
-            lDate = CInt(sReg) - 28800
-            sReg = CDate(DateAdd(DateInterval.Second, lDate, #1/1/1970#))
+            lDate = CInt(sReg)
+            sReg = CDate(DateAdd(DateInterval.Second, lDate, #1/1/1970#).ToLocalTime)
             On Error GoTo 0
             Return sReg
         End Get

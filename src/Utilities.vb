@@ -288,6 +288,7 @@ Module Utilities
     Dim oKey As Microsoft.Win32.RegistryKey
     oKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SYSTEM\CurrentControlSet\Control\ComputerName\ComputerName")
     sMachineName = CStr(oKey.GetValue("ComputerName"))
+    oKey.Close()
     ComputerName = sMachineName
   End Function
 

@@ -463,7 +463,7 @@ Public Class frmMain
         Call write_status(" OS Name:" & vbTab & vbTab & vbTab & vMachine.OS)
         ShowProgress()
         Call write_status(" OS Version:" & vbTab & vbTab & vbTab & vMachine.OS_Version & "." & vMachine.OSBuildNumber & " Build " & vMachine.OSBuildNumber)
-        Call write_status(" OS Manufacturer:" & vbTab & vbTab & vMachine.Manufacturer)
+        Call write_status(" OS Manufacturer:" & vbTab & vbTab & "Microsoft Corporation")
         ShowProgress()
         If StrComp(vMachine.Domain, "WORKGROUP", vbTextCompare) = 0 Then
             Call write_status(" OS Configuration:" & vbTab & vbTab & "Standalone Workstation")
@@ -1007,12 +1007,12 @@ Public Class frmMain
                 T.SelectedImageIndex = 8
                 tvDrives.Nodes(0).Nodes(iCount - 1).Nodes.Add(T)
 
-                ' Hex drops leading zeros, so one is restored before the dash splits the digits
+                ' Hex drops leading zeros, so they are restored before the dash splits the digits
                 ' into two groups of four: &H1A2B3C4 gives "1A2B3C4", then "01A2B3C4", then
                 ' "01A2-B3C4".
                 sSerial = Hex(c.SerialNumber)
                 If Len(sSerial) < 8 Then
-                    sSerial = "0" & sSerial
+                    sSerial = StrDup(8 - Len(sSerial), "0") & sSerial
                 End If
                 sSerial = Mid(sSerial, 1, 4) & "-" & Mid(sSerial, 5)
                 T = New System.Windows.Forms.TreeNode("Serial Number:     " & sSerial)

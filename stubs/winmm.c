@@ -4,13 +4,13 @@
 #include <stddef.h>
 #include <stdint.h>
 
-int64_t waveOutGetNumDevs(void)
+uint32_t waveOutGetNumDevs(void)
 {
     glob_t found;
-    int64_t count = 0;
+    uint32_t count = 0;
 
     if (glob("/dev/snd/pcmC*D*p", 0, NULL, &found) == 0)
-        count = (int64_t)found.gl_pathc;
+        count = (uint32_t)found.gl_pathc;
     globfree(&found);
     return count;
 }
