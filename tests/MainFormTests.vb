@@ -45,6 +45,20 @@ Public Class MainFormTests
             Assert.True(f.lbSysInfo.Visible)
             Assert.False(f.TabControl2.Visible)
             Assert.Equal(" Host Name:" & T3 & "TESTPC", f.lbSysInfo.Items(before + 1))
+
+            ' On a machine without a Run key the tabs still fill to the end.
+            Const RUN As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
+            Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(RUN)
+            Try
+                ClickToolbar(f, 3)
+                Assert.True(f.TabControl2.Visible)
+                Assert.False(f.ProgressBar1.Visible)
+            Finally
+                With Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RUN)
+                    .SetValue("Tray", "C:\tray.exe")
+                    .SetValue("Agent", "C:\agent.exe /quiet")
+                End With
+            End Try
         Finally
             f.Dispose()
         End Try
