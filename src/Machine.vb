@@ -535,7 +535,7 @@ Public Class Machine
             Dim sReg As String = Registry.LocalMachine.OpenSubKey(OS_INSTALL_DATE_KEY).GetValue(OS_INSTALL_DATE_DATA_KEY)
             Dim lDate As Integer
             lDate = CInt(sReg)
-            sReg = CDate(DateAdd(DateInterval.Second, lDate, #1/1/1970#).ToLocalTime)
+            sReg = DateAdd(DateInterval.Second, lDate, #1/1/1970#).ToLocalTime
             On Error GoTo 0
             Return sReg
         End Get
@@ -823,11 +823,10 @@ Public Class Machine
         Dim mStatus As MemoryStatus
         GlobalMemoryStatus(mStatus)
         Dim iVal As Long
-        Dim sVal As Integer
         Dim iRound As Integer
         Dim iTemp As Integer
 
-        iVal = CLng(mStatus.dwTotalPhys)
+        iVal = mStatus.dwTotalPhys
         ' Bytes are divided by 1024*1024. Assigning the result to an Integer rounds it to the
         ' nearest whole number instead of truncating.
         iRound = iVal / 1048576
@@ -836,26 +835,23 @@ Public Class Machine
         ' 3.906, which rounds to 4, giving "512 MB", and 130 gives "128 MB".
         If iRound > 128 Then
             iTemp = iRound / 128
-            sVal = iRound / 128
-            If sVal <> 0 Then
+            If iTemp <> 0 Then
                 iRound = 128 * iTemp
             End If
         End If
 
         sTotalPhysical = iRound & " MB"
 
-        iVal = CLng(mStatus.dwAvailPhys)
+        iVal = mStatus.dwAvailPhys
         iRound = iVal / 1048576
         sAvailablePhysical = CStr(iRound) & " MB"
 
-        iVal = CLng(mStatus.dwTotalVirtual)
+        iVal = mStatus.dwTotalVirtual
         iRound = iVal / 1048576
         sTotalVirtual = CStr(iRound) & " MB"
 
-        Dim iTemp1 As Long
-
-        iTemp1 = CLng(mStatus.dwAvailVirtual)
-        iRound = iTemp1 / 1048576
+        iVal = mStatus.dwAvailVirtual
+        iRound = iVal / 1048576
         sAvailableVirtual = CStr(iRound) & " MB"
     End Sub
 

@@ -203,7 +203,7 @@ Module Utilities
   End Function
 
   Public Sub GetMemInfo()
-    Dim temp, multiples, superplus As Integer
+    Dim temp, multiples As Integer
     Dim stmpMemSize As Double
     Dim tmpMem As MemoryStatusEx
     tmpMem.dwLength = Len(tmpMem)
@@ -215,8 +215,7 @@ Module Utilities
     temp = CInt(stmpMemSize)
     If temp > 128 Then
       multiples = CInt(temp / 128)
-      superplus = CInt(temp / 128)
-      If superplus <> 0 Then temp = 128 * multiples
+      If multiples <> 0 Then temp = 128 * multiples
     End If
     sTotalPhysical = CStr(temp) & " MB"
 
@@ -314,13 +313,13 @@ Module Utilities
     Dim iTemp As Integer
     iTemp = CInt(GetTickCount() / 1000)
 
-    iHours = CInt(iTemp \ 3600)
+    iHours = iTemp \ 3600
     If iHours > 23 Then
-      iDays = CInt(iHours \ 24)
+      iDays = iHours \ 24
       iHours = iHours Mod 24
     End If
-    iMinutes = CInt((iTemp Mod 3600) \ 60)
-    iSeconds = CInt((iTemp Mod 3600) Mod 60)
+    iMinutes = (iTemp Mod 3600) \ 60
+    iSeconds = (iTemp Mod 3600) Mod 60
 
 
     sSystemUpTime = CStr(iDays) & " Days, " & CStr(iHours) & " Hours, " & CStr(iMinutes) & " Minutes, " & CStr(iSeconds) & " Seconds."
@@ -375,7 +374,7 @@ Module Utilities
   End Sub
 
   Public Function IsWinNT() As Boolean
-    IsWinNT = CBool(IIf(OSPlatform = "Microsoft Windows NT" Or OSVersion = "5.1", True, False))
+    IsWinNT = (OSPlatform = "Microsoft Windows NT" Or OSVersion = "5.1")
   End Function
 
   Public Sub ShutDownNT(Optional ByVal Force As Boolean = False)
