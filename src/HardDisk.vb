@@ -75,9 +75,8 @@ Module HardDisk
             ' Drives that are not ready, such as empty removable or CD drives, show only path,
             ' type and readiness.
             If d.IsReady Then
-                ' 3 equals DriveTypeNetwork, so network drives show their share name instead of a
-                ' volume label.
-                If d.DriveType = 3 Then
+                ' Network drives show their share name instead of a volume label.
+                If d.DriveType = DriveTypeNetwork Then
                     s = s & TabStop & d.ShareName
                 Else
                     s = s & TabStop & d.VolumeName
@@ -126,7 +125,7 @@ Module HardDisk
         s = " " & New String("-", 130)
         frmMain.DefInstance.write_status(s)
 
-        fs = VariantType.Null
+        fs = Nothing
         On Error GoTo 0
         GenerateDriveInformation = True
     End Function

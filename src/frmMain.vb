@@ -656,7 +656,7 @@ Public Class frmMain
     Private Sub FillSystemTab()
         Dim T As System.Windows.Forms.TreeNode, iCount As Integer, s As String
         Dim sProcessors() As String
-        Dim iTotalHotFixes As Integer
+        Dim iTotalProcessors As Integer
 
         On Error Resume Next
         ' Removing the old root keeps refreshes from stacking trees. On an empty tree the error is
@@ -742,8 +742,8 @@ Public Class frmMain
         tvSystem.Nodes(0).Nodes.Add(T)
 
         sProcessors = mData.Processors
-        iTotalHotFixes = sProcessors.Length
-        T = New System.Windows.Forms.TreeNode(iTotalHotFixes.ToString & " Processors installed")
+        iTotalProcessors = sProcessors.Length
+        T = New System.Windows.Forms.TreeNode(iTotalProcessors.ToString & " Processors installed")
         T.ImageIndex = 1
         T.SelectedImageIndex = 1
         tvSystem.Nodes(0).Nodes.Add(T)
@@ -856,23 +856,23 @@ Public Class frmMain
     End Sub
     Private Sub FillHotFixTab()
         Dim iCount As Integer, T As System.Windows.Forms.TreeNode
-        Dim iHot() As String
+        Dim sHotFixes() As String
 
         On Error Resume Next
         tvHotFixes.Nodes(0).Remove()
         tvHotFixes.Nodes.Add("HotFix(s) installed")
 
-        iHot = mData.HotFixes
-        If iHot.Length Then
+        sHotFixes = mData.HotFixes
+        If sHotFixes.Length Then
             ' The root shows a count only when hotfixes exist. Otherwise it keeps the generic
             ' caption.
-            tvHotFixes.Nodes(0).Text = iHot.Length.ToString & " HotFix(s) installed"
-            For iCount = 0 To iHot.Length - 1
+            tvHotFixes.Nodes(0).Text = sHotFixes.Length.ToString & " HotFix(s) installed"
+            For iCount = 0 To sHotFixes.Length - 1
                 ' Display formatted count followed by name of hotfix.
                 If iCount < 10 And iCount <> 9 Then
-                    T = New System.Windows.Forms.TreeNode(" [0" & CStr(iCount + 1) & "]: " & iHot(iCount).ToString)
+                    T = New System.Windows.Forms.TreeNode(" [0" & CStr(iCount + 1) & "]: " & sHotFixes(iCount).ToString)
                 Else
-                    T = New System.Windows.Forms.TreeNode(" [" & CStr(iCount + 1) & "]: " & iHot(iCount).ToString)
+                    T = New System.Windows.Forms.TreeNode(" [" & CStr(iCount + 1) & "]: " & sHotFixes(iCount).ToString)
                 End If
                 T.ImageIndex = 12
                 T.SelectedImageIndex = 12
@@ -973,9 +973,8 @@ Public Class frmMain
 
             ' The remaining details are only available when the drive is ready
             If c.IsReady Then
-                ' In the FileSystemObject, DriveType 3 is a network drive, so its share name is
-                ' shown in place of a volume label.
-                If c.DriveType = 3 Then
+                ' A network drive shows its share name in place of a volume label.
+                If c.DriveType = HardDisk.DriveTypeNetwork Then
                     T = New System.Windows.Forms.TreeNode("Name:     " & c.ShareName)
                 Else
                     T = New System.Windows.Forms.TreeNode("Name:     " & c.VolumeName)
@@ -1023,7 +1022,7 @@ Public Class frmMain
             iCount = iCount + 1
         Next
         tvDrives.ExpandAll()
-        objItem = vbNull
+        objItem = Nothing
         On Error GoTo 0
     End Sub
     Private Sub mnuAbout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuAbout.Click
